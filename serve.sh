@@ -7,7 +7,7 @@ cd "$(dirname "$0")"
 ROOT=$PWD
 RUN=/tmp/expense-host
 PAGE=http://127.0.0.1:8080/ExpenseMaterial.aspx
-export MONO_IOMAP=all PATH=$ROOT/stubs:$PATH
+export PATH=$ROOT/stubs:$PATH
 mkdir -p $RUN
 dotnet build src/App.vbproj -nologo -v q
 
@@ -37,15 +37,17 @@ pids+=($!)
 nginx -p $ROOT/ -c $ROOT/host/nginx.conf &
 pids+=($!)
 for try in $(seq 120); do
-    curl -sf -o /dev/null $PAGE && break
+    (exec 3<>/dev/tcp/127.0.0.1/9000) 2>/dev/null && curl -sf -o /dev/null $PAGE && break
     kill -0 "${pids[@]}" || { cat $RUN/mono.log; exit 1; }
     sleep 1
 done
 
 if [ "${1:-}" = test ]; then
-    dotnet test tests/Tests.vbproj -nologo 2>&1 | tee $RUN/test.log
+    status=0
+    dotnet test tests/Tests.vbproj -nologo > $RUN/test.log 2>&1 || status=$?
+    cat $RUN/test.log
     sed -n 's/.*Failed: *\([0-9]*\), Passed: *\([0-9]*\).*/\2 passed, \1 failed/p' $RUN/test.log
-    grep -q "Failed: *0," $RUN/test.log
+    exit $status
 else
     echo "Serving $PAGE (Ctrl-C stops)"
     wait
