@@ -12,6 +12,12 @@ Public Class ExpenseMaterialTests
             "INSERT INTO expensematerialgroup VALUES (1, 1), (2, 3); INSERT INTO expenseproductgroup VALUES (1, 'P01'), (2, 'P02')")
     End Sub
 
+    Private Sub StartInsert(ByVal name As String, ByVal ordering As String)
+        page.Press("ImgInsert")
+        page.Type("TxtExpenseGroupName", name)
+        page.Type("TxtOrdering", ordering)
+    End Sub
+
     <Fact>
     Public Sub OpeningListsTheGroupsByOrderingAndFillsTheCheckLists()
         TwoGroupsWithLinks()
@@ -110,8 +116,7 @@ Public Class ExpenseMaterialTests
     Public Sub AnEmptyNameOrOrderingAlertsAndSavesNothing()
         TwoGroupsWithLinks()
         page.Open()
-        page.Press("ImgInsert")
-        page.Type("TxtOrdering", "3")
+        StartInsert("", "3")
         page.Press("BtnInsert")
         Assert.Contains("alert('กรุณากรอกชื่อกลุ่ม ')", page.Html)
         page.Type("TxtExpenseGroupName", "ค่าอาหาร")
@@ -136,9 +141,7 @@ Public Class ExpenseMaterialTests
     Public Sub ASecondOtherProductsGroupClearsTheFirstOnesFlag()
         TwoGroupsWithLinks()
         page.Open()
-        page.Press("ImgInsert")
-        page.Type("TxtExpenseGroupName", "ค่าอาหาร")
-        page.Type("TxtOrdering", "3")
+        StartInsert("ค่าอาหาร", "3")
         page.Type("RbtnOtherProductInsert", "1")
         page.Press("BtnInsert")
         Assert.Equal({"ค่าไฟ 0 1", "ค่าน้ำ 0 2", "ค่าอาหาร 1 3"}, page.Rows())
@@ -148,9 +151,7 @@ Public Class ExpenseMaterialTests
     Public Sub AProductGroupLinkedToAnotherGroupIsNotLinkedAgain()
         TwoGroupsWithLinks()
         page.Open()
-        page.Press("ImgInsert")
-        page.Type("TxtExpenseGroupName", "ค่าอาหาร")
-        page.Type("TxtOrdering", "3")
+        StartInsert("ค่าอาหาร", "3")
         page.Tick("CkbProducts", "อาหาร", "ของหวาน")
         page.Press("BtnInsert")
         page.Press(page.RowButton("ค่าอาหาร", "ImgSearch"))
