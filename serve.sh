@@ -13,7 +13,7 @@ dotnet build src/App.vbproj -nologo -v q
 
 pids=() db_started=
 stop() {
-    [ ${#pids[@]} -gt 0 ] && kill "${pids[@]}" 2>/dev/null
+    [ ${#pids[@]} -gt 0 ] && kill "${pids[@]}" 2>/dev/null && wait
     [ -n "$db_started" ] && service mariadb stop >/dev/null
     return 0
 }
