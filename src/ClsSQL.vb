@@ -10,7 +10,7 @@ Namespace ClsSQLForWeb
             Return objDataTable
         End Function
 
-        Private Function Command(ByVal objCnn As OdbcConnection, ByVal strSQL As String, ByVal values() As Object) As OdbcCommand
+        Private Function Command(ByVal objCnn As OdbcConnection, ByVal strSQL As String, ByVal ParamArray values() As Object) As OdbcCommand
             Dim objCmd As New OdbcCommand(strSQL, objCnn)
             For Each value As Object In values
                 objCmd.Parameters.AddWithValue("", value)
@@ -53,12 +53,12 @@ Namespace ClsSQLForWeb
 
         ''' <summary>The next free id of strField in strTable: its largest value plus one, 1 on an empty table.</summary>
         Public Function SelectMaxID(ByVal objCnn As OdbcConnection, ByVal strTable As String, ByVal strField As String) As Integer
-            Return CInt(Command(objCnn, "SELECT COALESCE(MAX(`" & strField & "`), 0) + 1 FROM `" & strTable & "`", New Object() {}).ExecuteScalar())
+            Return CInt(Command(objCnn, "SELECT COALESCE(MAX(`" & strField & "`), 0) + 1 FROM `" & strTable & "`").ExecuteScalar())
         End Function
 
         ''' <summary>Clears the other-products flag of every group, so that at most one group holds it.</summary>
         Public Sub UpdateOtherProduct(ByVal objCnn As OdbcConnection)
-            Command(objCnn, "UPDATE expensegroupname SET OtherProduct = 0", New Object() {}).ExecuteNonQuery()
+            Command(objCnn, "UPDATE expensegroupname SET OtherProduct = 0").ExecuteNonQuery()
         End Sub
 
         Public Function InsertExpenseGroupName(ByVal objCnn As OdbcConnection, ByVal PMGroupID As Integer, ByVal PMGroupName As String, ByVal OtherProduct As Integer, ByVal Ordering As Integer, ByRef ErrMsg As String) As Boolean
@@ -82,17 +82,17 @@ Namespace ClsSQLForWeb
         End Function
 
         Public Sub DeleteExpenseMaterialGroup(ByVal objCnn As OdbcConnection, ByVal PMGroupID As Integer)
-            Command(objCnn, "DELETE FROM expensematerialgroup WHERE PMGroupID = ?", New Object() {PMGroupID}).ExecuteNonQuery()
+            Command(objCnn, "DELETE FROM expensematerialgroup WHERE PMGroupID = ?", PMGroupID).ExecuteNonQuery()
         End Sub
 
         Public Sub DeleteExpenseProduc(ByVal objCnn As OdbcConnection, ByVal PMGroupID As Integer)
-            Command(objCnn, "DELETE FROM expenseproductgroup WHERE PMGroupID = ?", New Object() {PMGroupID}).ExecuteNonQuery()
+            Command(objCnn, "DELETE FROM expenseproductgroup WHERE PMGroupID = ?", PMGroupID).ExecuteNonQuery()
         End Sub
 
         ''' <summary>True when the product group is already linked to an expense group other than PMGroupID.</summary>
         Public Function CheckProductGroup(ByVal objCnn As OdbcConnection, ByVal PMGroupID As Integer, ByVal ProductGroupCode As String) As Boolean
             Return CInt(Command(objCnn, "SELECT COUNT(*) FROM expenseproductgroup WHERE ProductGroupCode = ? AND PMGroupID <> ?",
-                New Object() {ProductGroupCode, PMGroupID}).ExecuteScalar()) > 0
+                ProductGroupCode, PMGroupID).ExecuteScalar()) > 0
         End Function
     End Class
 End Namespace
