@@ -112,28 +112,27 @@ Public Class ExpenseMaterialTests
         Assert.Equal("0 0", Browser.Db("SELECT (SELECT COUNT(*) FROM expensematerialgroup WHERE PMGroupID = 2), (SELECT COUNT(*) FROM expenseproductgroup WHERE PMGroupID = 2)").Replace(vbTab, " "))
     End Sub
 
+    ''' <summary>Saving with an empty name, then with an empty ordering, alerts each time and keeps the popup open.</summary>
+    Private Sub AssertEmptyFieldsAlert(ByVal nameBox As String, ByVal orderingBox As String, ByVal button As String, ByVal popup As String)
+        page.Type(nameBox, "")
+        page.Type(orderingBox, "3")
+        page.Press(button)
+        Assert.Contains("alert('กรุณากรอกชื่อกลุ่ม ')", page.Html)
+        page.Type(nameBox, "ค่าอาหาร")
+        page.Type(orderingBox, "")
+        page.Press(button)
+        Assert.Contains("alert('กรุณากรอกหมายเลขจัดเรียง ')", page.Html)
+        Assert.True(page.PopupOpen(popup))
+    End Sub
+
     <Fact>
     Public Sub AnEmptyNameOrOrderingAlertsAndSavesNothing()
         TwoGroupsWithLinks()
         page.Open()
-        StartInsert("", "3")
-        page.Press("BtnInsert")
-        Assert.Contains("alert('กรุณากรอกชื่อกลุ่ม ')", page.Html)
-        page.Type("TxtExpenseGroupName", "ค่าอาหาร")
-        page.Type("TxtOrdering", "")
-        page.Press("BtnInsert")
-        Assert.Contains("alert('กรุณากรอกหมายเลขจัดเรียง ')", page.Html)
-        Assert.True(page.PopupOpen("Pnl1"))
-
+        page.Press("ImgInsert")
+        AssertEmptyFieldsAlert("TxtExpenseGroupName", "TxtOrdering", "BtnInsert", "Pnl1")
         page.Press(page.RowButton("ค่าไฟ", "ImgUpdate"))
-        page.Type("TxtExpenseNameEdit", "")
-        page.Press("BtnUpdate")
-        Assert.Contains("alert('กรุณากรอกชื่อกลุ่ม ')", page.Html)
-        page.Type("TxtExpenseNameEdit", "ค่าไฟฟ้า")
-        page.Type("TxtOrderingEdit", "")
-        page.Press("BtnUpdate")
-        Assert.Contains("alert('กรุณากรอกหมายเลขจัดเรียง ')", page.Html)
-        Assert.True(page.PopupOpen("Pnl2"))
+        AssertEmptyFieldsAlert("TxtExpenseNameEdit", "TxtOrderingEdit", "BtnUpdate", "Pnl2")
         Assert.Equal("ค่าไฟ 0 1" & vbLf & "ค่าน้ำ 1 2", Browser.Db("SELECT PMGroupName, OtherProduct, Ordering FROM expensegroupname ORDER BY Ordering").Replace(vbTab, " "))
     End Sub
 
