@@ -33,7 +33,7 @@ Namespace ClsSQLForWeb
             Return Query(objCnn, "SELECT PMGroupID, PMGroupName, OtherProduct, Ordering FROM expensegroupname ORDER BY Ordering, PMGroupID")
         End Function
 
-        Public Function SearchMaterialGrroup(ByVal objCnn As OdbcConnection) As DataTable
+        Public Function SearchMaterialGroup(ByVal objCnn As OdbcConnection) As DataTable
             Return Query(objCnn, "SELECT MaterialGroupID, MaterialGroupName FROM materialgroup ORDER BY MaterialGroupID")
         End Function
 
@@ -85,7 +85,7 @@ Namespace ClsSQLForWeb
             Command(objCnn, "DELETE FROM expensematerialgroup WHERE PMGroupID = ?", PMGroupID).ExecuteNonQuery()
         End Sub
 
-        Public Sub DeleteExpenseProduc(ByVal objCnn As OdbcConnection, ByVal PMGroupID As Integer)
+        Public Sub DeleteExpenseProduct(ByVal objCnn As OdbcConnection, ByVal PMGroupID As Integer)
             Command(objCnn, "DELETE FROM expenseproductgroup WHERE PMGroupID = ?", PMGroupID).ExecuteNonQuery()
         End Sub
 

@@ -25,7 +25,7 @@ Partial Class Expense_ExpenseMaterial
         ' from view state, which keeps the row positions used by the handlers valid.
         If IsPostBack = False Then
             ShowMaterialGroupForInsert()
-            ShowProductGroupForInser()
+            ShowProductGroupForInsert()
             ShowMaterialGroupForEdit()
             ShowProductGroupForEdit()
 
@@ -53,7 +53,7 @@ Partial Class Expense_ExpenseMaterial
 
     Private Sub ShowMaterialGroupForInsert()
 
-        Dim objDataTable As DataTable = getInfo.SearchMaterialGrroup(objCnn)
+        Dim objDataTable As DataTable = getInfo.SearchMaterialGroup(objCnn)
         CkblMaterialInser.DataValueField = "MaterialGroupID"
         CkblMaterialInser.DataTextField = "MaterialGroupName"
         CkblMaterialInser.DataSource = objDataTable
@@ -61,14 +61,14 @@ Partial Class Expense_ExpenseMaterial
     End Sub
     Private Sub ShowMaterialGroupForEdit()
 
-        Dim objDataTable As DataTable = getInfo.SearchMaterialGrroup(objCnn)
+        Dim objDataTable As DataTable = getInfo.SearchMaterialGroup(objCnn)
         CkbMaterialEdit.DataValueField = "MaterialGroupID"
         CkbMaterialEdit.DataTextField = "MaterialGroupName"
         CkbMaterialEdit.DataSource = objDataTable
         CkbMaterialEdit.DataBind()
     End Sub
 
-    Private Sub ShowProductGroupForInser()
+    Private Sub ShowProductGroupForInsert()
 
         Dim objDataTable As DataTable = getInfo.SearchProductGroup(objCnn)
         CkbProducts.DataValueField = "ProductGroupCode"
@@ -246,7 +246,7 @@ Partial Class Expense_ExpenseMaterial
             LblError.Text = ErrorMsg
         Else
             getInfo.DeleteExpenseMaterialGroup(objCnn, PMGroupID)
-            getInfo.DeleteExpenseProduc(objCnn, PMGroupID)
+            getInfo.DeleteExpenseProduct(objCnn, PMGroupID)
             Dim objDataTable As DataTable = getInfo.SearchExpenseGroupName(objCnn)
             If objDataTable.Rows.Count > 0 Then
                 GvExpenseGroupName.DataSource = objDataTable
@@ -335,7 +335,7 @@ Partial Class Expense_ExpenseMaterial
             ' is inserted. A failed insert stops the loop and leaves only the links written so
             ' far.
             getInfo.DeleteExpenseMaterialGroup(objCnn, PMGroupID)
-            getInfo.DeleteExpenseProduc(objCnn, PMGroupID)
+            getInfo.DeleteExpenseProduct(objCnn, PMGroupID)
 
             For i = 0 To CkbMaterialEdit.Items.Count - 1
                 If CkbMaterialEdit.Items(i).Selected = True Then
