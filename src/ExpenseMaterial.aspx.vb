@@ -132,8 +132,7 @@ Partial Class Expense_ExpenseMaterial
             ' Already bound rows are just shown again. A group with no links is queried again on
             ' every expand.
             If GvMaterial.Rows.Count = 0 Then
-                Dim ObjDataTable As New DataTable
-                ObjDataTable = getInfo.SearchExpenseMaterialByPMGroupID(objCnn, CInt(GvExpenseGroupName.DataKeys(sender.tabindex).Value.ToString))
+                Dim ObjDataTable As DataTable = getInfo.SearchExpenseMaterialByPMGroupID(objCnn, CInt(GvExpenseGroupName.DataKeys(sender.tabindex).Value.ToString))
                 If ObjDataTable.Rows.Count > 0 Then
                     GvMaterial.DataSource = ObjDataTable
                     GvMaterial.DataBind()
@@ -152,8 +151,7 @@ Partial Class Expense_ExpenseMaterial
 
 
             If GvProduct.Rows.Count = 0 Then
-                Dim ObjDataTable As New DataTable
-                ObjDataTable = getInfo.SearchExpenseProductByPMGroupID(objCnn, CInt(GvExpenseGroupName.DataKeys(sender.tabindex).Value.ToString))
+                Dim ObjDataTable As DataTable = getInfo.SearchExpenseProductByPMGroupID(objCnn, CInt(GvExpenseGroupName.DataKeys(sender.tabindex).Value.ToString))
                 If ObjDataTable.Rows.Count > 0 Then
                     GvProduct.DataSource = ObjDataTable
                     GvProduct.DataBind()
@@ -184,13 +182,9 @@ Partial Class Expense_ExpenseMaterial
             If TxtOrdering.Text = "" Then
                 ScriptManager.RegisterStartupScript(Me.Page, GetType(String), "Test", "<script>alert('กรุณากรอกหมายเลขจัดเรียง ')</script>", False)
             Else
-                Dim srtTable, strField As String
-                Dim PMGroupID As Integer
-                srtTable = "expensegroupname"
-                strField = "PMGroupID"
                 ' The id is fetched before the insert so the same value can key the group row and
                 ' all of its link rows.
-                PMGroupID = getInfo.SelectMaxID(objCnn, srtTable, strField)
+                Dim PMGroupID As Integer = getInfo.SelectMaxID(objCnn, "expensegroupname", "PMGroupID")
                 Dim ErrMsg As String = ""
                 ' Runs before the group row is written and only when the flag is 1. It is not
                 ' undone if the insert that follows fails.
@@ -378,8 +372,7 @@ Partial Class Expense_ExpenseMaterial
 
             ' The rebind cleared every child grid and reset the images, so the edited row is
             ' loaded and shown expanded again.
-            Dim ObjDataTable As New DataTable
-            ObjDataTable = getInfo.SearchExpenseMaterialByPMGroupID(objCnn, CInt(GvExpenseGroupName.DataKeys(PMGroup).Value.ToString))
+            Dim ObjDataTable As DataTable = getInfo.SearchExpenseMaterialByPMGroupID(objCnn, CInt(GvExpenseGroupName.DataKeys(PMGroup).Value.ToString))
             If ObjDataTable.Rows.Count > 0 Then
                 GvMaterial.DataSource = ObjDataTable
                 GvMaterial.DataBind()
@@ -392,8 +385,7 @@ Partial Class Expense_ExpenseMaterial
                 GvMaterial.Visible = False
             End If
 
-            Dim ObjDataTable2 As New DataTable
-            ObjDataTable2 = getInfo.SearchExpenseProductByPMGroupID(objCnn, CInt(GvExpenseGroupName.DataKeys(PMGroup).Value.ToString))
+            Dim ObjDataTable2 As DataTable = getInfo.SearchExpenseProductByPMGroupID(objCnn, CInt(GvExpenseGroupName.DataKeys(PMGroup).Value.ToString))
             If ObjDataTable2.Rows.Count > 0 Then
                 GvProduct.DataSource = ObjDataTable2
                 GvProduct.DataBind()
