@@ -94,11 +94,11 @@ Partial Class Expense_ExpenseMaterial
             ' The row position goes into TabIndex as well as CommandArgument, because the click
             ' handlers read sender.tabindex to find their row and its DataKeys entry.
             Iminfo.CommandArgument = index.ToString
-            Iminfo.TabIndex = index.ToString
+            Iminfo.TabIndex = index
             ImgDelete.CommandArgument = index.ToString
-            ImgDelete.TabIndex = index.ToString
+            ImgDelete.TabIndex = index
             ImgUpdate.CommandArgument = index.ToString
-            ImgUpdate.TabIndex = index.ToString
+            ImgUpdate.TabIndex = index
             index += 1
         End If
     End Sub
@@ -132,7 +132,7 @@ Partial Class Expense_ExpenseMaterial
             ' Already bound rows are just shown again. A group with no links is queried again on
             ' every expand.
             If GvMaterial.Rows.Count = 0 Then
-                Dim ObjDataTable As DataTable = getInfo.SearchExpenseMaterialByPMGroupID(objCnn, CInt(GvExpenseGroupName.DataKeys(sender.tabindex).Value.ToString))
+                Dim ObjDataTable As DataTable = getInfo.SearchExpenseMaterialByPMGroupID(objCnn, CInt(GvExpenseGroupName.DataKeys(sender.tabindex).Value))
                 If ObjDataTable.Rows.Count > 0 Then
                     GvMaterial.DataSource = ObjDataTable
                     GvMaterial.DataBind()
@@ -151,7 +151,7 @@ Partial Class Expense_ExpenseMaterial
 
 
             If GvProduct.Rows.Count = 0 Then
-                Dim ObjDataTable As DataTable = getInfo.SearchExpenseProductByPMGroupID(objCnn, CInt(GvExpenseGroupName.DataKeys(sender.tabindex).Value.ToString))
+                Dim ObjDataTable As DataTable = getInfo.SearchExpenseProductByPMGroupID(objCnn, CInt(GvExpenseGroupName.DataKeys(sender.tabindex).Value))
                 If ObjDataTable.Rows.Count > 0 Then
                     GvProduct.DataSource = ObjDataTable
                     GvProduct.DataBind()
@@ -231,7 +231,7 @@ Partial Class Expense_ExpenseMaterial
     End Sub
 
     Protected Sub ImgDelete_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs)
-        Dim PMGroupID As Integer = GvExpenseGroupName.DataKeys(sender.tabindex).Value.ToString
+        Dim PMGroupID As Integer = GvExpenseGroupName.DataKeys(sender.tabindex).Value
         Dim ErrorMsg As String = ""
 
         ' The link rows are deleted only after the group row is deleted, and their results are not
@@ -255,7 +255,7 @@ Partial Class Expense_ExpenseMaterial
     End Sub
 
     Protected Sub ImgUpdate_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs)
-        Dim PMGroupID As Integer = GvExpenseGroupName.DataKeys(sender.tabindex).Value.ToString
+        Dim PMGroupID As Integer = GvExpenseGroupName.DataKeys(sender.tabindex).Value
 
         ' The group being edited is kept in Session, because BtnUpdate_Click has no row to read it
         ' from.
@@ -360,7 +360,7 @@ Partial Class Expense_ExpenseMaterial
                 ' Finds the edited group's new position after the rebind, since a changed ordering
                 ' can move it. If the key is not found, PMGroup stays 0 and the first row is
                 ' expanded.
-                If GvExpenseGroupName.DataKeys(i).Value.ToString = PMGroupID Then
+                If GvExpenseGroupName.DataKeys(i).Value = PMGroupID Then
                     PMGroup = i
                     Exit For
                 End If
@@ -372,7 +372,7 @@ Partial Class Expense_ExpenseMaterial
 
             ' The rebind cleared every child grid and reset the images, so the edited row is
             ' loaded and shown expanded again.
-            Dim ObjDataTable As DataTable = getInfo.SearchExpenseMaterialByPMGroupID(objCnn, CInt(GvExpenseGroupName.DataKeys(PMGroup).Value.ToString))
+            Dim ObjDataTable As DataTable = getInfo.SearchExpenseMaterialByPMGroupID(objCnn, CInt(GvExpenseGroupName.DataKeys(PMGroup).Value))
             If ObjDataTable.Rows.Count > 0 Then
                 GvMaterial.DataSource = ObjDataTable
                 GvMaterial.DataBind()
@@ -385,7 +385,7 @@ Partial Class Expense_ExpenseMaterial
                 GvMaterial.Visible = False
             End If
 
-            Dim ObjDataTable2 As DataTable = getInfo.SearchExpenseProductByPMGroupID(objCnn, CInt(GvExpenseGroupName.DataKeys(PMGroup).Value.ToString))
+            Dim ObjDataTable2 As DataTable = getInfo.SearchExpenseProductByPMGroupID(objCnn, CInt(GvExpenseGroupName.DataKeys(PMGroup).Value))
             If ObjDataTable2.Rows.Count > 0 Then
                 GvProduct.DataSource = ObjDataTable2
                 GvProduct.DataBind()
