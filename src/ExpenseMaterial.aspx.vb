@@ -355,24 +355,24 @@ Partial Class Expense_ExpenseMaterial
 
             Call ShowGridViewExpenseGroupName()
 
-            Dim PMGroup As Integer = 0
+            Dim EditedRowIndex As Integer = 0
             For i = 0 To GvExpenseGroupName.Rows.Count - 1
                 ' Finds the edited group's new position after the rebind, since a changed ordering
-                ' can move it. If the key is not found, PMGroup stays 0 and the first row is
+                ' can move it. If the key is not found, EditedRowIndex stays 0 and the first row is
                 ' expanded.
                 If GvExpenseGroupName.DataKeys(i).Value = PMGroupID Then
-                    PMGroup = i
+                    EditedRowIndex = i
                     Exit For
                 End If
             Next
 
-            Dim Img As ImageButton = GvExpenseGroupName.Rows(PMGroup).FindControl("ImgSearch")
-            Dim GvMaterial As GridView = GvExpenseGroupName.Rows(PMGroup).FindControl("GvMaterial")
-            Dim GvProduct As GridView = GvExpenseGroupName.Rows(PMGroup).FindControl("GvProducts")
+            Dim Img As ImageButton = GvExpenseGroupName.Rows(EditedRowIndex).FindControl("ImgSearch")
+            Dim GvMaterial As GridView = GvExpenseGroupName.Rows(EditedRowIndex).FindControl("GvMaterial")
+            Dim GvProduct As GridView = GvExpenseGroupName.Rows(EditedRowIndex).FindControl("GvProducts")
 
             ' The rebind cleared every child grid and reset the images, so the edited row is
             ' loaded and shown expanded again.
-            Dim ObjDataTable As DataTable = getInfo.SearchExpenseMaterialByPMGroupID(objCnn, CInt(GvExpenseGroupName.DataKeys(PMGroup).Value))
+            Dim ObjDataTable As DataTable = getInfo.SearchExpenseMaterialByPMGroupID(objCnn, CInt(GvExpenseGroupName.DataKeys(EditedRowIndex).Value))
             If ObjDataTable.Rows.Count > 0 Then
                 GvMaterial.DataSource = ObjDataTable
                 GvMaterial.DataBind()
@@ -385,7 +385,7 @@ Partial Class Expense_ExpenseMaterial
                 GvMaterial.Visible = False
             End If
 
-            Dim ObjDataTable2 As DataTable = getInfo.SearchExpenseProductByPMGroupID(objCnn, CInt(GvExpenseGroupName.DataKeys(PMGroup).Value))
+            Dim ObjDataTable2 As DataTable = getInfo.SearchExpenseProductByPMGroupID(objCnn, CInt(GvExpenseGroupName.DataKeys(EditedRowIndex).Value))
             If ObjDataTable2.Rows.Count > 0 Then
                 GvProduct.DataSource = ObjDataTable2
                 GvProduct.DataBind()
